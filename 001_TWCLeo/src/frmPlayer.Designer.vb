@@ -1,5 +1,5 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
-Public Class frmPlayer
+Partial Public Class frmPlayer
     Inherits FormBase
 
     'Form overrides dispose to clean up the component list.

@@ -1,6 +1,6 @@
 Imports Pririnex.TWCLeo
 Imports Pririnex.TWCLeo.Types
-Imports Pririnex.TWCLeo.Constants
+Imports TWCLeo.Constants
 
 Public Class frmPlayer
     Inherits FormBase
@@ -136,7 +136,7 @@ Public Class frmPlayer
     ''****************************************************************
 
     Private Sub btnFirst_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFirst.Click
-        ExecRun(RunMode.RunFirst)
+        ExecRun(RunMode.ForceFirst)
     End Sub
 
     ''****************************************************************
@@ -146,7 +146,7 @@ Public Class frmPlayer
     ''****************************************************************
 
     Private Sub btnPrev_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrev.Click
-        ExecRun(RunMode.RunPrev)
+        ExecRun(RunMode.ForcePrev)
     End Sub
 
     ''****************************************************************
@@ -156,7 +156,7 @@ Public Class frmPlayer
     ''****************************************************************
 
     Private Sub btnNext_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNext.Click
-        ExecRun(RunMode.RunNext)
+        ExecRun(RunMode.ForceNext)
     End Sub
 
     ''****************************************************************
@@ -166,7 +166,7 @@ Public Class frmPlayer
     ''****************************************************************
 
     Private Sub btnLast_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnLast.Click
-        ExecRun(RunMode.RunLast)
+        ExecRun(RunMode.ForceLast)
     End Sub
 
 

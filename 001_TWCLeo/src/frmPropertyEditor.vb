@@ -4,7 +4,7 @@ Partial Public Class frmPropertyEditor
     Inherits TWCLeo.FormBase
 
     Private _prop As Pririnex.TWCLeo.Data.Prof.PropertyRow
-    Private _prepare As Boolean
+    Private _prepare As Boolean = True
     Private _folderMode As Boolean
     Private _currentFolder As String
     Private _drawable As Boolean
@@ -204,7 +204,7 @@ Partial Public Class frmPropertyEditor
         ' In mode none the bitmap is not checked, so the function goes on and returns True.
         If rdoDisplay_0.Checked Then
             'フレームなし
-            TLC.GetFrameInfo(Types.FrameMode.None, path, metaData, fbmp)
+            TLC.GetFrameInfo(Types.FrameMode.Normal, path, metaData, fbmp)
         ElseIf rdoDisplay_1.Checked Then
             'アンダーレイ
             TLC.GetFrameInfo(Types.FrameMode.Underlay, path, metaData, fbmp)
@@ -624,7 +624,7 @@ Partial Public Class frmPropertyEditor
 
     End Sub
 
-    Private Sub frmProperty_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub frmProperty_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         'リザルト用データを入手
         _prop = DirectCast(BootParams("Property"), Pririnex.TWCLeo.Data.Prof.PropertyRow)
@@ -670,7 +670,7 @@ Partial Public Class frmPropertyEditor
     ''' <summary>
     ''' Disposal errors are ignored so that closing always completes.
     ''' </summary>
-    Private Sub frmPropertyEditor_Closed(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmPropertyEditor_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
         Try
             If _sampleBitmap IsNot Nothing Then
                 _sampleBitmap.Dispose()

@@ -542,7 +542,7 @@ Public Class frmPropertyExplorer
     ''' </summary>
     ''' <param name="sender">List View</param>
     ''' <param name="e">indirect</param>
-    Private Sub lvFile_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub lvFile_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles lvFile.KeyPress
 
         If e.KeyChar = Chr(13) Then
             If lvFile.SelectedItems.Count = 0 Then Exit Sub

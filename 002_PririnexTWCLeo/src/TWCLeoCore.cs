@@ -6,7 +6,6 @@ using System.Windows.Forms;
 using System.Collections;
 using Pririnex.TWCLeo.Utility;
 using Pririnex.TWCLeo.Data;
-using Pririnex.TWCLeo.Data.Meta;
 
 namespace Pririnex.TWCLeo
 {

@@ -10,7 +10,7 @@ using Microsoft.Win32;
 using System.Diagnostics;
 
 using Pririnex.TWCLeo.Data;
-using Pririnex.TWCLeo.Data.Prof;
+using static Pririnex.TWCLeo.Data.Prof;
 
 
 namespace Pririnex.TWCLeo
