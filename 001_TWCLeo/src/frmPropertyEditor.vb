@@ -641,7 +641,7 @@ Partial Public Class frmPropertyEditor
             Try
                 ' Any exception, including a failed cast to Bitmap, is reported as a missing file.
                 ' GDI+ keeps the file open until the bitmap is disposed in the Closed handler.
-                _sampleBitmap = CType(Image.FromFile(_prop.Path & _prop.Filename), Bitmap)
+                _sampleBitmap = CType(Image.FromFile(System.IO.Path.GetFullPath(_prop.Path & _prop.Filename)), Bitmap)
             Catch ex As Exception
                 MsgBox("ファイルが見つかりません", MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, TWCLeoCore.VERSION_TEXT)
                 ' Returning after Close skips the rest of Load, so _tle is never created on this

@@ -51,8 +51,9 @@ Public Class frmPropertyExplorer
             fullpath = path
         Else
             ' Property rows store folder paths with a trailing "\", so the lookup key always ends
-            ' in one; "D:\Data" is looked up as "D:\Data\".
-            fullpath = path & "\"
+            ' in one; "D:\Data" is looked up as "D:\Data\". GetFullPath gives the same form as
+            ' TWCLeoCore.GetPropertyWithHierarchy where the file calls answer mixed separators.
+            fullpath = System.IO.Path.GetFullPath(path) & "\"
         End If
         ' フォルダが存在しない場合はNOP
         If Not System.IO.Directory.Exists(fullpath) Then
@@ -351,7 +352,7 @@ Public Class frmPropertyExplorer
                 ' the previous one is released first. DirectCast fails for an image that loads as
                 ' a Metafile, and that ends in the Catch like an unreadable file. Only the first
                 ' selected item is previewed.
-                _resultBitmap = DirectCast(System.Drawing.Image.FromFile(txtFolder.Text & RemoveMark(lvFile.SelectedItems(0).Text)), Bitmap)
+                _resultBitmap = DirectCast(System.Drawing.Image.FromFile(System.IO.Path.GetFullPath(txtFolder.Text & RemoveMark(lvFile.SelectedItems(0).Text))), Bitmap)
                 _srcRect = New Rectangle(0, 0, _resultBitmap.Width, _resultBitmap.Height)
                 _dstRect = GetAlignRectangle(_resultBitmap.Width, _resultBitmap.Height, picImage.Width, picImage.Height)
                 ' ビットマップの再表示
@@ -468,7 +469,8 @@ Public Class frmPropertyExplorer
         ' TreeNode.FullPath joins every ancestor's text with "\", so each level keeps its own
         ' mark. For example, root "■D:\Data" with child "□Photos" gives "■D:\Data\□Photos", and
         ' RemoveMark turns that into "D:\Data\Photos".
-        _targetPath = RemoveMark(e.Node.FullPath)
+        ' The separators are the system's, as in the keys of TWCLeoCore.GetPropertyWithHierarchy.
+        _targetPath = RemoveMark(e.Node.FullPath).Replace("\", System.IO.Path.DirectorySeparatorChar)
         MountFiles(_targetPath)
         lvFile.SelectedItems.Clear()
         SetGUIStatus()

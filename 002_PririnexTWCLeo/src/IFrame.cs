@@ -49,7 +49,7 @@ namespace Pririnex.TWCLeo
 			try
 			{
 				// Any load failure leaves _bmp null, so callers must check Bitmap for null.
-				_bmp = new Bitmap(_env.FramePath + path);
+				_bmp = new Bitmap(Path.GetFullPath(_env.FramePath + path));
 			}
 			catch(Exception ex)
 			{

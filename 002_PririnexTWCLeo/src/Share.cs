@@ -74,7 +74,8 @@ namespace Pririnex.TWCLeo
 		/// <summary>ファイル名(フルパスじゃない)取得</summary>
 		public static string GetFilename(string path)
 		{
-			int posSep = path.LastIndexOf("\\");
+			// "/" counts as a separator too, as it does on Windows and as Mono's file calls answer.
+			int posSep = path.LastIndexOfAny(new char[] { '\\', '/' });
 			if(posSep == -1) return path;
 			return path.Substring(posSep + 1, path.Length - posSep - 1);
 		}

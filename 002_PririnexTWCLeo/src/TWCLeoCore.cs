@@ -123,10 +123,16 @@ namespace Pririnex.TWCLeo
 				pd.Basic.ProfileName = copyName;
 				pd.SaveMe();
 
-				// Copy changerdata
-				File.Copy(this._env.ChangerFilename, Path.GetDirectoryName(this._env.ChangerFilename) + @"\" + copyName + ".chg", true);
+				// The changer and list files of orgName, under the names that copyName gets
+				Utility.Env org = GetEnv();
+				org.PrepareProfilePath(orgName);
+				Utility.Env copy = GetEnv();
+				copy.PrepareProfilePath(copyName);
+				// Copy changerdata (a profile that has never switched has none yet)
+				if(File.Exists(org.ChangerFilename))
+					File.Copy(org.ChangerFilename, copy.ChangerFilename, true);
 				// Copy listdata
-				File.Copy(this._env.ListFilename, Path.GetDirectoryName(this._env.ListFilename) + @"\" + copyName + ".lst", true);
+				File.Copy(org.ListFilename, copy.ListFilename, true);
 
 				return true;
 			}catch(Exception e){
@@ -440,7 +446,7 @@ namespace Pririnex.TWCLeo
 		{
 			Bitmap bmp = null;
 			try{
-				bmp = new Bitmap(_env.SamplePictureFile);
+				bmp = new Bitmap(Path.GetFullPath(_env.SamplePictureFile));
 			}catch(Exception e){
 				e.ToString();
 

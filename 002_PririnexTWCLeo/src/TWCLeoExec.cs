@@ -126,7 +126,7 @@ namespace Pririnex.TWCLeo
 				this._tlc.SaveChanger(this._cd);
 
 				//最終切り替え日時にデータがあった場合
-				if(!this._cd.LastChangedDate.Equals(""))
+				if(!Share.ToStr(this._cd.LastChangedDate).Equals(""))
 				{
 					//経過時間指定から、切り替え
 					DateTime dt = DateTime.Parse(this._cd.LastChangedDate);
@@ -210,7 +210,7 @@ namespace Pririnex.TWCLeo
             Bitmap bmpPic = null;
 			try
 			{
-				bmpPic = new Bitmap(this._list[newPos] as string);
+				bmpPic = new Bitmap(Path.GetFullPath(this._list[newPos] as string));
 			}
 			catch(Exception e)
 			{
@@ -270,7 +270,7 @@ namespace Pririnex.TWCLeo
             // The composed bitmap is written to the temp wallpaper file as BMP because the
             // wallpaper call takes a file path, not an image; the bitmap is disposed here, so
             // callers must not use it afterwards.
-            bmp.Save(this._tlc.Env.TempWallpaperFile, ImageFormat.Bmp);
+            bmp.Save(Path.GetFullPath(this._tlc.Env.TempWallpaperFile), ImageFormat.Bmp);
             bmp.Dispose();
             this.PutBitmapFileToDesktop(this._tlc.Env.TempWallpaperFile);
 		}
