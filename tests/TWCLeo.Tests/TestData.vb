@@ -1,0 +1,60 @@
+Imports System.Drawing
+Imports Microsoft.Win32
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' The tests' own data: their home (test.runsettings) holds Mono's registry, whose value Personal
+''' points the program at Documents there, emptied once per run.
+''' </summary>
+Friend Module TestData
+
+    Friend ReadOnly Documents As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), "Documents")
+
+    Sub New()
+        If Directory.Exists(Documents) Then Directory.Delete(Documents, True)
+        Directory.CreateDirectory(Documents)
+        Using key As RegistryKey = Registry.CurrentUser.CreateSubKey(".DEFAULT\Software\Microsoft\Windows\CurrentVersion\Explorer\User Shell Folders")
+            key.SetValue("Personal", Documents)
+        End Using
+    End Sub
+
+    ''' <summary>A picture folder with red.png at its top and sub/blue.png, written as the wizard gives it.</summary>
+    Friend Function Pictures(ByVal name As String) As String
+        Dim root As String = Path.Combine(Documents, "pics-" & name)
+        Directory.CreateDirectory(Path.Combine(root, "sub"))
+        SavePicture(Path.Combine(root, "red.png"), Color.Red)
+        SavePicture(Path.Combine(root, "sub", "blue.png"), Color.Blue)
+        Return root & "\"
+    End Function
+
+    Friend Sub SavePicture(ByVal file As String, ByVal color As Color)
+        Using bmp As New Bitmap(64, 48)
+            Using g As Graphics = Graphics.FromImage(bmp)
+                g.Clear(color)
+            End Using
+            bmp.Save(file, Imaging.ImageFormat.Png)
+        End Using
+    End Sub
+
+    ''' <summary>The wizard's profile (adopted, with its list) over a new picture folder; 640x480 wallpapers.</summary>
+    Friend Sub NewProfile(ByVal name As String)
+        Assert.True(Main.AddFirstProfile(name, Pictures(name)))
+        Main.PD.BasicProperty.WallpaperSize = 2
+        Main.TLC.SaveProfile(Main.PD)
+    End Sub
+
+    ''' <summary>Runs TWCLeoRun.exe as a scheduler would; gives what it printed, the desktop stand-in's lines among it.</summary>
+    Friend Function RunSwitch(Optional ByVal expectedExitCode As Integer = 0) As String
+        Dim info As New ProcessStartInfo("mono", """" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "TWCLeoRun.exe") & """")
+        info.UseShellExecute = False
+        info.RedirectStandardOutput = True
+        Using p As Process = Process.Start(info)
+            Dim output As String = p.StandardOutput.ReadToEnd()
+            p.WaitForExit()
+            Assert.Equal(expectedExitCode, p.ExitCode)
+            Return output
+        End Using
+    End Function
+
+End Module
