@@ -1,0 +1,72 @@
+Imports System.Text
+
+Public Class EditorTests
+
+    <Fact>
+    Public Sub CutPositionGoesFromThePropertyRowThroughTheChooserAndBack()
+        TestData.NewProfile("CutPos")
+        Dim row As Pririnex.TWCLeo.Data.Prof.PropertyRow = Main.PD.PrepareEditorRow(Main.PD.BasicProperty, Types.PropertyType.Basic)
+        row.AlignMode = "0"
+        row.CutPos = 5
+        Using editor As New frmPropertyEditor
+            editor.BootParams = New Hashtable From {{"Targets", 1}, {"Property", row}}
+            editor.Show()
+            Assert.Equal(frmPos.GetText(5), editor.cmdPos.Text)
+
+            Using chooser As New frmPos
+                chooser.CurrentPosText = editor.cmdPos.Text
+                chooser.Show()
+                chooser.cmdPos(7).PerformClick()
+                Assert.Equal(DialogResult.OK, chooser.DialogResult)
+                editor.cmdPos.Text = chooser.CurrentPosText
+            End Using
+            editor.chkDesktopColor.Checked = Not editor.chkDesktopColor.Checked
+        End Using
+        Assert.Equal(7, row.CutPos)
+    End Sub
+
+    <Fact>
+    Public Sub ProfileEditorSavesTheIntervalSettings()
+        TestData.NewProfile("ProfEditor")
+        Using editor As New frmProfEditor
+            editor.Show()
+            editor.rdoInterval_1.Checked = True
+            editor.txtCountDown.Text = "3"
+            editor.cmdOK.PerformClick()
+        End Using
+        Dim saved As ProfileData = Main.TLC.LoadProfile()
+        Assert.Equal("1", saved.Basic.IntervalMode)
+        Assert.Equal(3, saved.Basic.CountDownInterval)
+    End Sub
+
+    <Fact>
+    Public Sub ProfileManagerRefusesToDeleteTheAdoptedAndTheEditedProfile()
+        TestData.NewProfile("Edited")
+        TestData.NewProfile("Other")
+        TestData.NewProfile("Adopted")
+        Using manager As New frmProfSelector
+            manager.BootParams = New Hashtable From {{"EditProfile", "Edited"}}
+            manager.Show()
+            For Each name As String In {"Adopted", "Edited", "Other"}
+                manager.lstMain.SelectedItem = name
+                Assert.Equal(name = "Other", manager.cmdDelete.Enabled)
+            Next
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AuthorBoxShowsTheFramesAuthorTxt()
+        Dim file As String = Path.Combine(TestData.Documents, "Author.txt")
+        IO.File.WriteAllText(file, "Author=作者" & vbCrLf & "URL=http://frames.example/" & vbCrLf & "MailTo=a@frames.example" & vbCrLf & "Comment=枠",
+            Encoding.GetEncoding("Shift_JIS"))
+        Using box As New frmAuthor
+            box.AD = AuthorData.LoadAuthor(file)
+            box.Show()
+            Assert.Equal("作者", box.lblAuthor.Text)
+            Assert.Equal("http://frames.example/", box.lnkUrl.Text)
+            Assert.Equal("a@frames.example", box.lnkMailto.Text)
+            Assert.Equal("枠", box.txtComment.Text)
+        End Using
+    End Sub
+
+End Class

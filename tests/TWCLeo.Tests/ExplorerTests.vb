@@ -1,0 +1,78 @@
+Public Class ExplorerTests
+
+    <Fact>
+    Public Sub TreeAndFileListShowPlainNamesAndThePreviewSwitchIsSaved()
+        TestData.NewProfile("Explorer")
+        Using explorer As New frmPropertyExplorer
+            explorer.Show()
+            Dim root As TreeNode = explorer.tvFolder.Nodes(0)
+            Assert.Equal("■" & Main.PD.Basic.RootPath.TrimEnd("\"c), root.Text)
+            Assert.Equal("□sub", root.Nodes(0).Text)
+
+            explorer.tvFolder.SelectedNode = root
+            Assert.Equal("□red.png", explorer.lvFile.Items(0).Text)
+            explorer.lvFile.Items(0).Selected = True
+            Dim preview As Reflection.FieldInfo = GetType(frmPropertyExplorer).GetField("_resultBitmap", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            Dim until As Date = Now.AddSeconds(5)
+            While preview.GetValue(explorer) Is Nothing AndAlso Now < until
+                Application.DoEvents()
+            End While
+            Assert.Equal(64, DirectCast(preview.GetValue(explorer), Drawing.Bitmap).Width)
+
+            explorer.chkPreview.Checked = False
+            Assert.False(Main.TLC.LoadProfile().Basic.zPropertyExplorer_Preview)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub EditorOkSavesAFolderPropertyThatMarksTheFolderAndAppliesToItsPictures()
+        TestData.NewProfile("Edit")
+        Using explorer As New frmPropertyExplorer
+            explorer.Show()
+            Dim folder As TreeNode = explorer.tvFolder.Nodes(0).Nodes(0)
+            explorer.tvFolder.SelectedNode = folder
+            ' The Property Editor is modal: a timer chooses the mono filter in it and presses OK.
+            Dim timer As New Timer With {.Interval = 100}
+            AddHandler timer.Tick,
+                Sub()
+                    Dim editor As frmPropertyEditor = Application.OpenForms.OfType(Of frmPropertyEditor)().FirstOrDefault()
+                    If editor Is Nothing Then Return
+                    timer.Stop()
+                    editor.chkFilter_0.Checked = False
+                    editor.chkFilter_1.Checked = True
+                    editor.cmdOK.PerformClick()
+                End Sub
+            timer.Start()
+            explorer.miTvEdit.PerformClick()
+            timer.Dispose()
+
+            Assert.Equal("■sub", folder.Text)
+            explorer.cmdRefresh.PerformClick()
+            Assert.Equal("■sub", explorer.tvFolder.Nodes(0).Nodes(0).Text)
+        End Using
+        Dim picture As String = Directory.GetFiles(Main.PD.Basic.RootPath & "sub")(0)
+        Assert.True(TWCLeoCore.GetPropertyWithHierarchy(picture, False, Main.TLC.LoadProfile()).FilterMono)
+    End Sub
+
+    <Fact>
+    Public Sub DeletingAFolderPropertyUnmarksItButTheRootKeepsItsOwn()
+        TestData.NewProfile("Delete")
+        Main.PD.EditorRow().FilterMono = True
+        Main.PD.SetPropertiesAfterEdit(Path.GetFullPath(Main.PD.Basic.RootPath & "sub") & "\", {""}, Types.PropertyType.Folder)
+        Main.TLC.SaveProfile(Main.PD)
+        Using explorer As New frmPropertyExplorer
+            explorer.Show()
+            Dim root As TreeNode = explorer.tvFolder.Nodes(0)
+            Assert.Equal("■sub", root.Nodes(0).Text)
+
+            explorer.tvFolder.SelectedNode = root.Nodes(0)
+            explorer.miTvDelete.PerformClick()
+            Assert.Equal("□sub", root.Nodes(0).Text)
+            explorer.tvFolder.SelectedNode = root
+            explorer.miTvDelete.PerformClick()
+            Assert.StartsWith("■", root.Text)
+        End Using
+        Assert.Equal(1, Main.TLC.LoadProfile().Properties.Rows.Count)
+    End Sub
+
+End Class
