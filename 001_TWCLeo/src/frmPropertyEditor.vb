@@ -828,9 +828,10 @@ Partial Public Class frmPropertyEditor
 
     Private Sub lstFrame_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstFrame.SelectedIndexChanged
         If _folderMode = False Then
-            ' Index 0 is the return entry and is skipped here. In folder mode a single click
-            ' selects nothing; a folder opens on double-click.
-            If lstFrame.SelectedIndex <> 0 Then
+            ' Index 0 is the return entry and is skipped here, as is -1 (nothing selected, as
+            ' after the list is refilled). In folder mode a single click selects nothing; a
+            ' folder opens on double-click.
+            If lstFrame.SelectedIndex > 0 Then
                 'いちおう先頭がフォルダ移動なのでそれだけははずす…
                 If rdoDisplay_1.Checked Then
                     ' The folder comes first in the stored name. InitScreen reads it back as token
