@@ -5,12 +5,22 @@ using System.IO;
 using Microsoft.Win32;
 
 [assembly: Xunit.CollectionBehavior(DisableTestParallelization = true)]
+[assembly: Pririnex.TWCLeo.Tests.TestHome]
 
 namespace Pririnex.TWCLeo.Tests
 {
+	/// <summary>Runs before every test: the first reaches TestData, which seeds the tests' home before the library reads it.</summary>
+	internal sealed class TestHomeAttribute : Xunit.Sdk.BeforeAfterTestAttribute
+	{
+		public override void Before(System.Reflection.MethodInfo methodUnderTest)
+		{
+			System.Runtime.CompilerServices.RuntimeHelpers.RunClassConstructor(typeof(TestData).TypeHandle);
+		}
+	}
+
 	/// <summary>
 	/// The tests' own data: their home (test.runsettings) holds Mono's registry, whose value
-	/// Personal points the program at Documents there, emptied once per run.
+	/// Personal points the program at Documents there; both are emptied once per run.
 	/// </summary>
 	internal static class TestData
 	{
@@ -19,7 +29,9 @@ namespace Pririnex.TWCLeo.Tests
 
 		static TestData()
 		{
-			if(Directory.Exists(Documents)) Directory.Delete(Documents, true);
+			foreach(string folder in new string[] {Documents,
+				Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), ".mono")})
+				if(Directory.Exists(folder)) Directory.Delete(folder, true);
 			Directory.CreateDirectory(Documents);
 			using(RegistryKey key = Registry.CurrentUser.CreateSubKey(
 				@".DEFAULT\Software\Microsoft\Windows\CurrentVersion\Explorer\User Shell Folders"))

@@ -2,21 +2,51 @@ Imports System.Drawing
 Imports Microsoft.Win32
 
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+<Assembly: TestHome>
+
+''' <summary>
+''' Runs around every test: before the first one reaches the program's code, TestData seeds the
+''' tests' home; a message box that a test reached fails it.
+''' </summary>
+Friend NotInheritable Class TestHomeAttribute
+    Inherits Xunit.Sdk.BeforeAfterTestAttribute
+
+    Public Overrides Sub Before(ByVal methodUnderTest As Reflection.MethodInfo)
+        TestData.MessageBoxes.Clear()
+    End Sub
+
+    Public Overrides Sub After(ByVal methodUnderTest As Reflection.MethodInfo)
+        Assert.Empty(TestData.MessageBoxes)
+    End Sub
+
+End Class
 
 ''' <summary>
 ''' The tests' own data: their home (test.runsettings) holds Mono's registry, whose value Personal
-''' points the program at Documents there, emptied once per run.
+''' points the program at Documents there; both are emptied once per run.
 ''' </summary>
 Friend Module TestData
 
     Friend ReadOnly Documents As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), "Documents")
 
+    ''' <summary>The captions of the message boxes shown since the test began, each closed at once so that none hangs the host.</summary>
+    Friend ReadOnly MessageBoxes As New Collections.Generic.List(Of String)
+
     Sub New()
-        If Directory.Exists(Documents) Then Directory.Delete(Documents, True)
+        For Each folder As String In {Documents, Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), ".mono")}
+            If Directory.Exists(folder) Then Directory.Delete(folder, True)
+        Next
         Directory.CreateDirectory(Documents)
         Using key As RegistryKey = Registry.CurrentUser.CreateSubKey(".DEFAULT\Software\Microsoft\Windows\CurrentVersion\Explorer\User Shell Folders")
             key.SetValue("Personal", Documents)
         End Using
+        AddHandler Application.Idle,
+            Sub()
+                For Each box As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm").ToArray()
+                    MessageBoxes.Add(box.Text)
+                    box.Close()
+                Next
+            End Sub
     End Sub
 
     ''' <summary>A picture folder with red.png at its top and sub/blue.png, written as the wizard gives it.</summary>
