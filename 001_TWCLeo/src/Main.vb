@@ -306,6 +306,10 @@ Retry:
         Dim frmFirst As frmWizFirst
         Dim frmProfName As frmWizProfileName
         Dim profileName As String = ""
+        ' AddFirstProfile moves TLC and PD onto the new profile; the profile being edited is put
+        ' back at the end, whatever the outcome.
+        Dim editName As String = TLC.ProfileName
+        Dim editPD As ProfileData = PD
 
         Try
             'Setup wizard process begin
@@ -325,6 +329,8 @@ Retry:
         Finally
             If Not frmFirst Is Nothing Then frmFirst.Dispose()
             If Not frmProfName Is Nothing Then frmProfName.Dispose()
+            TLC.ProfileName = editName
+            PD = editPD
         End Try
     End Function
     '*******************************************************************************

@@ -55,6 +55,34 @@ Public Class EditorTests
     End Sub
 
     <Fact>
+    Public Sub ProfileManagerNewKeepsTheEditedProfileBeingEdited()
+        TestData.NewProfile("Home")
+        Dim trip As String = TestData.Pictures("Trip")
+        Using manager As New frmProfSelector
+            manager.BootParams = New Hashtable From {{"EditProfile", "Home"}}
+            manager.Show()
+            ' The wizard's name page is modal: a timer fills it in and presses Next.
+            Dim timer As New Timer With {.Interval = 100}
+            AddHandler timer.Tick,
+                Sub()
+                    Dim page As frmWizProfileName = Application.OpenForms.OfType(Of frmWizProfileName)().FirstOrDefault()
+                    If page Is Nothing Then Return
+                    timer.Stop()
+                    page.txtPath.Text = trip
+                    page.txtMyProfile.Text = "Trip"
+                    page.cmdNext.PerformClick()
+                End Sub
+            timer.Start()
+            manager.cmdNew.PerformClick()
+            timer.Dispose()
+            Assert.Contains("Trip", manager.lstMain.Items.Cast(Of String)())
+        End Using
+        Assert.Equal("Home", Main.TLC.ProfileName)
+        Assert.Equal("Home", Main.PD.Basic.ProfileName)
+        Assert.Equal("Home", Main.TLC.LoadGlobal().SelectedProfileName)
+    End Sub
+
+    <Fact>
     Public Sub AuthorBoxShowsTheFramesAuthorTxt()
         Dim file As String = Path.Combine(TestData.Documents, "Author.txt")
         IO.File.WriteAllText(file, "Author=作者" & vbCrLf & "URL=http://frames.example/" & vbCrLf & "MailTo=a@frames.example" & vbCrLf & "Comment=枠",
