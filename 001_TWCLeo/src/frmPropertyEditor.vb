@@ -714,6 +714,8 @@ Partial Public Class frmPropertyEditor
         End If
         Dim bmp As Bitmap
 
+        ' Without automatic preview nothing is composed until Refresh, so it is composed here.
+        If Not chkAutoRefresh.Checked Then CreateBitmap()
         ' A copy is handed over, so _resultBitmap stays with the form for painting and is disposed
         ' on close.
         bmp = New Bitmap(_resultBitmap)
@@ -1020,7 +1022,8 @@ Partial Public Class frmPropertyEditor
         sfDialog.RestoreDirectory = True
         sfDialog.OverwritePrompt = True
 
-        sfDialog.ShowDialog(Me)
+        ' Cancel saves nothing, though the dialog keeps the last file name.
+        If sfDialog.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then Return
         txtPath.Text = sfDialog.FileName
 
         ' An empty file name skips saving.
@@ -1029,13 +1032,14 @@ Partial Public Class frmPropertyEditor
             ' The filter alternates description and pattern, and FilterIndex starts at 1. Counting
             ' tokens from 0, FilterIndex 2 gives token 3, "JPG".
             targetExt = Share.GetToken(sfDialog.Filter, sfDialog.FilterIndex * 2 - 1, "|")
-            If System.IO.Path.GetExtension(txtPath.Text).ToUpper = targetExt.ToUpper() Then
+            If System.IO.Path.GetExtension(txtPath.Text).ToUpper = "." & targetExt.ToUpper() Then
                 targetExt = ""
             Else
                 targetExt = "." & targetExt
             End If
 
             Dim bmp As Bitmap
+            If Not chkAutoRefresh.Checked Then CreateBitmap()
             ' Saved from a copy that is disposed right after. The preview bitmap is left in place.
             bmp = New Bitmap(_resultBitmap)
 

@@ -26,6 +26,27 @@ Public Class EditorTests
     End Sub
 
     <Fact>
+    Public Sub SetAsWallpaperNowWithoutAutomaticPreviewComposesTheCurrentSettings()
+        TestData.NewProfile("Manual")
+        Main.PD.Basic.zPropertyEditor_AutoRefresh = False
+        Dim row As Pririnex.TWCLeo.Data.Prof.PropertyRow = Main.PD.PrepareEditorRow(Main.PD.BasicProperty, Types.PropertyType.File)
+        row.Path = Main.PD.Basic.RootPath
+        row.Filename = "red.png"
+        Using editor As New frmPropertyEditor
+            editor.BootParams = New Hashtable From {{"Targets", 1}, {"Property", row}}
+            editor.Show()
+            editor.chkFilter_0.Checked = False
+            editor.chkFilter_1.Checked = True
+            editor.cmdSetWall.PerformClick()
+        End Using
+        Dim wallpaper As String = Directory.GetFiles(Path.Combine(TestData.Documents, "TWC.NET Leo", "User"), "LEO_*Manual.BMP").Single()
+        Using bmp As New Drawing.Bitmap(wallpaper)
+            Dim grey As Drawing.Color = bmp.GetPixel(bmp.Width \ 2, bmp.Height \ 2)
+            Assert.True(grey.R = grey.G AndAlso grey.G = grey.B AndAlso grey.B > 0, grey.ToString())
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ProfileEditorSavesTheIntervalSettings()
         TestData.NewProfile("ProfEditor")
         Using editor As New frmProfEditor
