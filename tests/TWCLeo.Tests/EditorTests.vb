@@ -82,20 +82,13 @@ Public Class EditorTests
         Using manager As New frmProfSelector
             manager.BootParams = New Hashtable From {{"EditProfile", "Home"}}
             manager.Show()
-            ' The wizard's name page is modal: a timer fills it in and presses Next.
-            Dim timer As New Timer With {.Interval = 100}
-            AddHandler timer.Tick,
-                Sub()
-                    Dim page As frmWizProfileName = Application.OpenForms.OfType(Of frmWizProfileName)().FirstOrDefault()
-                    If page Is Nothing Then Return
-                    timer.Stop()
+            ' The wizard's name page is modal: it gets the name and folder and Next.
+            TestData.AnswerModal(Of frmWizProfileName)(Sub() manager.cmdNew.PerformClick(),
+                Sub(page)
                     page.txtPath.Text = trip
                     page.txtMyProfile.Text = "Trip"
                     page.cmdNext.PerformClick()
-                End Sub
-            timer.Start()
-            manager.cmdNew.PerformClick()
-            timer.Dispose()
+                End Sub)
             Assert.Contains("Trip", manager.lstMain.Items.Cast(Of String)())
         End Using
         Assert.Equal("Home", Main.TLC.ProfileName)

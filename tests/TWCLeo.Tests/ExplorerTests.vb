@@ -31,20 +31,13 @@ Public Class ExplorerTests
             explorer.Show()
             Dim folder As TreeNode = explorer.tvFolder.Nodes(0).Nodes(0)
             explorer.tvFolder.SelectedNode = folder
-            ' The Property Editor is modal: a timer chooses the mono filter in it and presses OK.
-            Dim timer As New Timer With {.Interval = 100}
-            AddHandler timer.Tick,
-                Sub()
-                    Dim editor As frmPropertyEditor = Application.OpenForms.OfType(Of frmPropertyEditor)().FirstOrDefault()
-                    If editor Is Nothing Then Return
-                    timer.Stop()
+            ' The Property Editor is modal: it gets the mono filter and OK.
+            TestData.AnswerModal(Of frmPropertyEditor)(Sub() explorer.miTvEdit.PerformClick(),
+                Sub(editor)
                     editor.chkFilter_0.Checked = False
                     editor.chkFilter_1.Checked = True
                     editor.cmdOK.PerformClick()
-                End Sub
-            timer.Start()
-            explorer.miTvEdit.PerformClick()
-            timer.Dispose()
+                End Sub)
 
             Assert.Equal("■sub", folder.Text)
             explorer.cmdRefresh.PerformClick()

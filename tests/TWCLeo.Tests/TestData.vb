@@ -74,6 +74,21 @@ Friend Module TestData
         Main.TLC.SaveProfile(Main.PD)
     End Sub
 
+    ''' <summary>Runs open, which shows a modal form of type T; a timer hands that form to answer once it is up.</summary>
+    Friend Sub AnswerModal(Of T As Form)(ByVal open As Action, ByVal answer As Action(Of T))
+        Dim timer As New Timer With {.Interval = 100}
+        AddHandler timer.Tick,
+            Sub()
+                Dim modal As T = Application.OpenForms.OfType(Of T)().FirstOrDefault()
+                If modal Is Nothing Then Return
+                timer.Stop()
+                answer(modal)
+            End Sub
+        timer.Start()
+        open()
+        timer.Dispose()
+    End Sub
+
     ''' <summary>Runs TWCLeoRun.exe as a scheduler would; gives what it printed, the desktop stand-in's lines among it.</summary>
     Friend Function RunSwitch(Optional ByVal expectedExitCode As Integer = 0) As String
         Dim info As New ProcessStartInfo("mono", """" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "TWCLeoRun.exe") & """")
