@@ -96,7 +96,7 @@ Module Main
                 End If
             End If
         Catch ex As Exception
-
+            MsgBox(ex.ToString(), MsgBoxStyle.Critical, TWCLeoCore.VERSION_TEXT)
         Finally
             ' Finally also runs after the early Exit Sub, so the mutex is closed on every path.
             If Not mu Is Nothing Then
@@ -251,6 +251,8 @@ Module Main
 
         Catch ex As Exception
             MsgBox("プロファイルの作成に失敗しました", MsgBoxStyle.Critical Or MsgBoxStyle.OkOnly, TWCLeoCore.VERSION_TEXT)
+            ' A profile saved before the failure is removed, so the name can be used again.
+            If TLC.ProfileName = profileName Then TLC.DeleteProfile()
             ' Clear both so no half-created profile or global data is left in use.
             PD = Nothing : GD = Nothing
             Return False
@@ -276,6 +278,7 @@ Module Main
             'Setup wizard process begin
 Retry:
             ' A fresh form is built on each retry, because the previous one has already closed.
+            If Not frmProfName Is Nothing Then frmProfName.Dispose()
             frmProfName = New frmWizProfileName
             frmProfName.ProfileName = profileName
             If frmProfName.ShowDialog() = DialogResult.Cancel Then Return False
@@ -290,10 +293,11 @@ Retry:
             Return True
 
         Catch ex As Exception
-
+            MsgBox(ex.ToString(), MsgBoxStyle.Critical, TWCLeoCore.VERSION_TEXT)
         Finally
             If Not frmFirst Is Nothing Then frmFirst.Dispose()
             If Not frmProfName Is Nothing Then frmProfName.Dispose()
+            If Not frmCont Is Nothing Then frmCont.Dispose()
         End Try
     End Function
     '*******************************************************************************
@@ -314,6 +318,7 @@ Retry:
         Try
             'Setup wizard process begin
 Retry:
+            If Not frmProfName Is Nothing Then frmProfName.Dispose()
             frmProfName = New frmWizProfileName
             frmProfName.Text = "新規作成"
             frmProfName.ProfileName = profileName
@@ -325,7 +330,7 @@ Retry:
             Return True
 
         Catch ex As Exception
-
+            MsgBox(ex.ToString(), MsgBoxStyle.Critical, TWCLeoCore.VERSION_TEXT)
         Finally
             If Not frmFirst Is Nothing Then frmFirst.Dispose()
             If Not frmProfName Is Nothing Then frmProfName.Dispose()

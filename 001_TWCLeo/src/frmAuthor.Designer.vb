@@ -96,7 +96,7 @@ Partial Class frmAuthor
 		Me.txtComment.Multiline = True
 		Me.txtComment.Name = "txtComment"
 		Me.txtComment.ReadOnly = True
-		Me.txtComment.ScrollBars = System.Windows.Forms.ScrollBars.Horizontal
+		Me.txtComment.ScrollBars = System.Windows.Forms.ScrollBars.Vertical
 		Me.txtComment.Size = New System.Drawing.Size(384, 104)
 		Me.txtComment.TabIndex = 6
 		Me.txtComment.TabStop = False

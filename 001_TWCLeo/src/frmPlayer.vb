@@ -69,6 +69,7 @@ Public Class frmPlayer
                 MsgBox(exec.LastError.ErrorMsg + vbCrLf + exec.LastError.ErrorPos, MsgBoxStyle.Exclamation, TWCLeoCore.VERSION_TEXT)
             End If
         Catch ex As Exception
+            MsgBox(ex.ToString(), MsgBoxStyle.Critical, TWCLeoCore.VERSION_TEXT)
         Finally
             If (Not exec Is Nothing) Then
                 exec.Dispose()

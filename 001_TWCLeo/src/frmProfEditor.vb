@@ -240,9 +240,15 @@ Public Class frmProfEditor
         createNewList = (_orgPath <> txtPath.Text)
         If createNewList Then
             PD.CleanUpProperties(txtPath.Text)
+        ElseIf Main.Changed Then
+            ' A path change saved by an earlier build in this session stays signalled.
+            createNewList = True
         End If
         _listCreated = True
         _orgPath = txtPath.Text
+        ' The list now matches these settings, so OK compares later changes against them.
+        _orgShuffleList = shuffleList
+        _orgMax = txtMax.Text
         SaveProfile(createNewList)
         MsgBox("壁紙リストを作成しました。", MsgBoxStyle.Information, TWCLeoCore.VERSION_TEXT)
     End Sub
@@ -265,8 +271,9 @@ Public Class frmProfEditor
         End If
 
         If _orgPath <> txtPath.Text OrElse _orgShuffleList <> shuffleList OrElse _orgMax <> Me.txtMax.Text Then
-            ' When a list was already built in this dialog, OK saves without building it again.
-            If _listCreated = False Then
+            ' When a list was already built in this dialog with the same order and maximum, OK
+            ' saves without building it again.
+            If _listCreated = False OrElse _orgShuffleList <> shuffleList OrElse _orgMax <> Me.txtMax.Text Then
                 If MsgBox("壁紙リスト作成時の設定が変更されたので壁紙リストを作成します。よろしいですか？", MsgBoxStyle.YesNo Or MsgBoxStyle.Question, TWCLeoCore.VERSION_TEXT) <> MsgBoxResult.Yes Then
                     Exit Sub
                 End If

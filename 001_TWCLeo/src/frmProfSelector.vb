@@ -24,7 +24,7 @@ Public Class frmProfSelector
 
     ''' <summary>
     ''' In select-only mode with a selection, only Adopt is enabled and the other buttons keep their
-    ''' state; with no selection, every button is disabled.
+    ''' state; with no selection, every button but New is disabled.
     ''' </summary>
     Private Sub SetGUIStatus()
         Dim b As Boolean = (Me.lstMain.SelectedIndex <> -1)
@@ -37,7 +37,7 @@ Public Class frmProfSelector
 
         Me.cmdDecide.Enabled = b
         Me.cmdEdit.Enabled = b
-        Me.cmdNew.Enabled = b
+        Me.cmdNew.Enabled = True
         Me.cmdDup.Enabled = b
 
         Me.cmdRename.Enabled = b

@@ -115,8 +115,8 @@ Partial Public Class frmPropertyEditor
             txtRightSpace.Enabled = True
             txtTopSpace.Enabled = True
             txtBottomSpace.Enabled = True
-            rdoType_0.Enabled = True
-            rdoType_1.Enabled = True
+            rdoType_0.Enabled = (cboSize.SelectedIndex <> 1)
+            rdoType_1.Enabled = (cboSize.SelectedIndex <> 1)
         End If
 
         chkDesktopColor.Enabled = chkRGB
@@ -218,6 +218,8 @@ Partial Public Class frmPropertyEditor
                 Return False
             End If
         End If
+        ' Only the metadata is used below, so the frame image is released at once.
+        If fbmp IsNot Nothing Then fbmp.Dispose()
 
         ' From here the function returns True; what follows only applies metadata locks.
         GetFrameImage = True
@@ -609,6 +611,7 @@ Partial Public Class frmPropertyEditor
             h = _sampleBitmap.Height
         End If
 
+        If _resultBitmap IsNot Nothing Then _resultBitmap.Dispose()
         _resultBitmap = _tle.CreateWallpaper(_sampleBitmap, w, h)
 
         If _resultBitmap Is Nothing Then

@@ -60,7 +60,12 @@ Public Class frmPropertyExplorer
             MsgBox("フォルダにアクセスできませんでした", MsgBoxStyle.Critical, VERSION_TEXT)
         Else
             ' サブフォルダの存在チェックとフォルダの再帰生成
-            dirs = System.IO.Directory.GetDirectories(path)
+            Try
+                dirs = System.IO.Directory.GetDirectories(path)
+            Catch ex As UnauthorizedAccessException
+                ' A folder that cannot be read, as on a drive root, is shown without subfolders.
+                dirs = New String() {}
+            End Try
             If dirs.Length > 0 Then
                 ' Single quotes are doubled because a DataTable filter escapes them that way
                 ' inside a string literal. A folder is marked when it has any row of type 'f' or
@@ -106,7 +111,12 @@ Public Class frmPropertyExplorer
             MsgBox("フォルダにアクセスできませんでした", MsgBoxStyle.Critical, VERSION_TEXT)
         Else
             ' ファイルがあればマウント
-            files = TWCLeoCore.GetTargetFiles(path, True)
+            Try
+                files = TWCLeoCore.GetTargetFiles(path, True)
+            Catch ex As UnauthorizedAccessException
+                MsgBox("フォルダにアクセスできませんでした", MsgBoxStyle.Critical, VERSION_TEXT)
+                Exit Sub
+            End Try
             For Each file In files
                 ' File rows are matched on both the folder key, with its trailing "\", and the
                 ' file name.
@@ -348,6 +358,7 @@ Public Class frmPropertyExplorer
             Try
                 ' ビットマップ領域の開放/生成
                 If _resultBitmap IsNot Nothing Then _resultBitmap.Dispose()
+                _resultBitmap = Nothing
                 ' FromFile keeps the image file open until the bitmap is disposed, which is why
                 ' the previous one is released first. DirectCast fails for an image that loads as
                 ' a Metafile, and that ends in the Catch like an unreadable file. Only the first
@@ -358,8 +369,8 @@ Public Class frmPropertyExplorer
                 ' ビットマップの再表示
                 picImage.Refresh()
             Catch ex As Exception
-                ' After a failed load, _resultBitmap can still point at the disposed bitmap; the
-                ' empty rectangles make picImage_Paint skip it.
+                ' After a failed load there is no bitmap, and picImage_Paint and RefreshPreview
+                ' skip it.
                 _srcRect = New Rectangle(0, 0, 0, 0)
                 _dstRect = New Rectangle(0, 0, 0, 0)
                 MsgBox("ファイルが読み込めませんでした", MsgBoxStyle.Exclamation, VERSION_TEXT)

@@ -124,7 +124,8 @@ namespace Pririnex.TWCLeo
                     }
                 }
             }
-            catch (IOException ie) {
+            catch (SystemException ie) {
+                // An unreadable file or a space value that is not a number marks it invalid.
                 ie.ToString();
                 work.Clear(true);
             }

@@ -229,9 +229,8 @@ namespace Pririnex.TWCLeo
 				prevpos = tpos + dlen;
 				count++;
 			}
-			// Counts the delimiters in text plus the added one and then adds 1, so "a,b" gives 4,
-			// not 2.
-			return count + 1;
+			// Counts the delimiters in text plus the added one, one per token, so "a,b" gives 2.
+			return count;
 		}
 
 		/// <summary>トークン数取得 (デフォルトデリミタ=",")</summary>
@@ -275,13 +274,15 @@ namespace Pririnex.TWCLeo
                             return OSVer.WinNT;
                         case 5:
                             // Major 5 is split on Minor: 0 gives Win2000, any other gives WinXP.
-                            // Major 6 and up break out and end as WinMe.
                             if (os.Version.Minor == 0) // Win2000
                                 return OSVer.Win2000;
                             else
                                 return OSVer.WinXP;
 
                     }
+                    // Major 6 and up are later NT systems and count as WinXP.
+                    if (os.Version.Major > 5)
+                        return OSVer.WinXP;
                     break;
                 case PlatformID.Win32Windows:
                     // Under Win32Windows, Minor 10 maps to Win98 and every other value to WinMe.

@@ -376,7 +376,13 @@ namespace Pririnex.TWCLeo
 			
 			// 表示できるファイルのみAddする。
 			string[] files;
-			files = Directory.GetFiles(targetPath);
+			try{
+				files = Directory.GetFiles(targetPath);
+			}catch(UnauthorizedAccessException e){
+				// A folder that cannot be read is skipped with its subfolders.
+				e.ToString();
+				return;
+			}
 			if(files != null){
 				for(int i=0; i<files.Length; i++){
 					if(IsSupported(files[i])){

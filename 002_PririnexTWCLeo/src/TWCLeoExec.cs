@@ -195,6 +195,7 @@ namespace Pririnex.TWCLeo
             this._list = this.MountList(ref newPos, runMode);
             if (this._list == null || this._list.Count == 0)
             {
+                this._le.SetError("壁紙リストファイルが読み込めませんでした", Share.GetExecPos());
                 return;
             }
 
@@ -450,6 +451,8 @@ namespace Pririnex.TWCLeo
         private Bitmap DrawSub(Bitmap bmpOrg, bool preview)
         {
             this._le.Clear();
+            // The caller's bitmap; every other bitmap made here is released before returning.
+            Bitmap bmpSrc = bmpOrg;
 
             //フィルタ処理
             int filterNo = 0;
@@ -684,6 +687,7 @@ namespace Pririnex.TWCLeo
                                     g2.DrawImage(bmpFrame, new Rectangle(0, 0, bmpResult.Width, bmpResult.Height), new Rectangle(0, 0, bmpFrame.Width, bmpFrame.Height), GraphicsUnit.Pixel);
                                     bmpOrg = this.ProcessFilter(filterNo, bmpOrg);
                                     g2.DrawImage(bmpOrg, rProcessed, rOrg, GraphicsUnit.Pixel);
+                                    if (bmpOrg != bmpSrc) bmpOrg.Dispose();
                                     bmpOrg = bmpResult2;
                                     rProcessed = new Rectangle(0, 0, bmpResult.Width, bmpResult.Height);
                                     rOrg = rProcessed;
@@ -696,6 +700,7 @@ namespace Pririnex.TWCLeo
                                     rProcessed = new Rectangle(0, 0, bmpResult.Width, bmpResult.Height);
                                     rOrg = rProcessed;
                                     bmpOrg = this.ProcessFilter(filterNo, bmpOrg);
+                                    if (bmpOrg != bmpResult2) bmpResult2.Dispose();
                                 }
                                 g2.Dispose();
                             }
@@ -714,6 +719,7 @@ namespace Pririnex.TWCLeo
                                     bmpOrg = this.ProcessFilter(filterNo, bmpOrg);
                                     g2.DrawImage(bmpOrg, rProcessed, rOrg, GraphicsUnit.Pixel);
                                     FrameOverlay.Draw(bmpResult2, bmpWork);
+                                    if (bmpOrg != bmpSrc) bmpOrg.Dispose();
                                     bmpOrg = bmpResult2;
                                     rProcessed = new Rectangle(0, 0, bmpResult.Width, bmpResult.Height);
                                     rOrg = rProcessed;
@@ -726,9 +732,11 @@ namespace Pririnex.TWCLeo
                                     rProcessed = new Rectangle(0, 0, bmpResult.Width, bmpResult.Height);
                                     rOrg = rProcessed;
                                     bmpOrg = this.ProcessFilter(filterNo, bmpOrg);
+                                    if (bmpOrg != bmpResult2) bmpResult2.Dispose();
                                 }
                                 g2.Dispose();
                                 gWork.Dispose();
+                                bmpWork.Dispose();
                             }
                             break;
                     }
@@ -748,6 +756,8 @@ namespace Pririnex.TWCLeo
             }
 
             g.Dispose();
+            if (bmpOrg != bmpSrc) bmpOrg.Dispose();
+            if (bmpFrame != null) bmpFrame.Dispose();
 
             return bmpResult;
         }

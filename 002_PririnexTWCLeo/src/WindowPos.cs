@@ -72,7 +72,17 @@ namespace Pririnex.TWCLeo //040808@
 				_maximized = false;
 			}
 			else
+			{
+				// A form never closed in the normal state takes its restore size from RestoreBounds.
+				if( _width == 0 )
+				{
+					_left	= f.RestoreBounds.Left;
+					_top	= f.RestoreBounds.Top;
+					_width	= f.RestoreBounds.Width;
+					_height	= f.RestoreBounds.Height;
+				}
 				_maximized = true;
+			}
 		}
 	}
 }

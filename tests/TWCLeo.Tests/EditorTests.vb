@@ -61,6 +61,29 @@ Public Class EditorTests
     End Sub
 
     <Fact>
+    Public Sub ProfileEditorKeepsAFolderChangeSignalledAndRebuildsTheListAfterTheOrderChanges()
+        TestData.NewProfile("MakeList")
+        Main.Changed = False
+        TestData.MessageBoxAnswer = DialogResult.Yes
+        Using editor As New frmProfEditor
+            editor.Show()
+            editor.txtPath.Text = TestData.Pictures("MakeListOther")
+            editor.rdoSort_0.Checked = True
+            editor.cmdMakeList.PerformClick()
+            editor.cmdMakeList.PerformClick()
+            Assert.True(Main.Changed)
+
+            editor.rdoSort_1.Checked = True
+            editor.cmdOK.PerformClick()
+        End Using
+        ' Make list asks and reports, then only reports; OK asks before it rebuilds.
+        Assert.Equal(4, TestData.MessageBoxes.Count)
+        TestData.MessageBoxes.Clear()
+        Dim list As String = Directory.GetFiles(Path.Combine(TestData.Documents, "TWC.NET Leo", "System", "Profiles"), "*_MakeList.lst").Single()
+        Assert.EndsWith("blue.png", File.ReadAllLines(list)(0))
+    End Sub
+
+    <Fact>
     Public Sub ProfileManagerRefusesToDeleteTheAdoptedAndTheEditedProfile()
         TestData.NewProfile("Edited")
         TestData.NewProfile("Other")

@@ -25,6 +25,33 @@ Public Class ExplorerTests
     End Sub
 
     <Fact>
+    Public Sub AFileThatCannotBeReadAfterAPreviewLeavesNoPreviewToResize()
+        TestData.NewProfile("Unreadable")
+        IO.File.WriteAllText(Path.Combine(TestData.Documents, "pics-Unreadable", "broken.png"), "not a picture")
+        Using explorer As New frmPropertyExplorer
+            explorer.Show()
+            explorer.tvFolder.SelectedNode = explorer.tvFolder.Nodes(0)
+            explorer.lvFile.Items(1).Selected = True
+            Dim preview As Reflection.FieldInfo = GetType(frmPropertyExplorer).GetField("_resultBitmap", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            Dim until As Date = Now.AddSeconds(5)
+            While preview.GetValue(explorer) Is Nothing AndAlso Now < until
+                Application.DoEvents()
+            End While
+            explorer.lvFile.Items(1).Selected = False
+            explorer.lvFile.Items(0).Selected = True
+            ' The preview timer's load is run here: a message box shown inside DoEvents would get
+            ' no Idle event to close it.
+            explorer.Timer1.Enabled = False
+            GetType(frmPropertyExplorer).GetMethod("CreateBitmap", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(explorer, Nothing)
+            Assert.Single(TestData.MessageBoxes)
+            TestData.MessageBoxes.Clear()
+
+            explorer.Width += 40
+            Assert.Null(preview.GetValue(explorer))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub EditorOkSavesAFolderPropertyThatMarksTheFolderAndAppliesToItsPictures()
         TestData.NewProfile("Edit")
         Using explorer As New frmPropertyExplorer

@@ -6,13 +6,14 @@ Imports Microsoft.Win32
 
 ''' <summary>
 ''' Runs around every test: before the first one reaches the program's code, TestData seeds the
-''' tests' home; a message box that a test reached fails it.
+''' tests' home; a message box that a test reached and did not clear fails it.
 ''' </summary>
 Friend NotInheritable Class TestHomeAttribute
     Inherits Xunit.Sdk.BeforeAfterTestAttribute
 
     Public Overrides Sub Before(ByVal methodUnderTest As Reflection.MethodInfo)
         TestData.MessageBoxes.Clear()
+        TestData.MessageBoxAnswer = DialogResult.Cancel
     End Sub
 
     Public Overrides Sub After(ByVal methodUnderTest As Reflection.MethodInfo)
@@ -32,6 +33,9 @@ Friend Module TestData
     ''' <summary>The captions of the message boxes shown since the test began, each closed at once so that none hangs the host.</summary>
     Friend ReadOnly MessageBoxes As New Collections.Generic.List(Of String)
 
+    ''' <summary>The button that closes each message box; Cancel unless the test chose another.</summary>
+    Friend MessageBoxAnswer As DialogResult = DialogResult.Cancel
+
     Sub New()
         For Each folder As String In {Documents, Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), ".mono")}
             If Directory.Exists(folder) Then Directory.Delete(folder, True)
@@ -44,7 +48,7 @@ Friend Module TestData
             Sub()
                 For Each box As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm").ToArray()
                     MessageBoxes.Add(box.Text)
-                    box.Close()
+                    box.DialogResult = MessageBoxAnswer
                 Next
             End Sub
     End Sub
