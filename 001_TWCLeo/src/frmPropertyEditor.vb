@@ -271,8 +271,9 @@ Partial Public Class frmPropertyEditor
         ' earlier frame.
         _wallpaperSizeLock = lockWallpaperSize
         _spaceLock = lockSpace
-        rdoType_0.Enabled = enableSpaceType
-        rdoType_1.Enabled = enableSpaceType
+        ' Wallpaper size index 1 keeps margins in %, as SetGUIStatus does.
+        rdoType_0.Enabled = enableSpaceType AndAlso cboSize.SelectedIndex <> 1
+        rdoType_1.Enabled = enableSpaceType AndAlso cboSize.SelectedIndex <> 1
         txtLeftSpace.Enabled = enableSpace
         txtRightSpace.Enabled = enableSpace
         txtTopSpace.Enabled = enableSpace
