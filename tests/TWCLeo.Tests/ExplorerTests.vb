@@ -11,13 +11,7 @@ Public Class ExplorerTests
 
             explorer.tvFolder.SelectedNode = root
             Assert.Equal("□red.png", explorer.lvFile.Items(0).Text)
-            explorer.lvFile.Items(0).Selected = True
-            Dim preview As Reflection.FieldInfo = GetType(frmPropertyExplorer).GetField("_resultBitmap", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-            Dim until As Date = Now.AddSeconds(5)
-            While preview.GetValue(explorer) Is Nothing AndAlso Now < until
-                Application.DoEvents()
-            End While
-            Assert.Equal(64, DirectCast(preview.GetValue(explorer), Drawing.Bitmap).Width)
+            Assert.Equal(64, Preview(explorer, 0).Width)
 
             explorer.chkPreview.Checked = False
             Assert.False(Main.TLC.LoadProfile().Basic.zPropertyExplorer_Preview)
@@ -31,12 +25,7 @@ Public Class ExplorerTests
         Using explorer As New frmPropertyExplorer
             explorer.Show()
             explorer.tvFolder.SelectedNode = explorer.tvFolder.Nodes(0)
-            explorer.lvFile.Items(1).Selected = True
-            Dim preview As Reflection.FieldInfo = GetType(frmPropertyExplorer).GetField("_resultBitmap", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-            Dim until As Date = Now.AddSeconds(5)
-            While preview.GetValue(explorer) Is Nothing AndAlso Now < until
-                Application.DoEvents()
-            End While
+            Assert.NotNull(Preview(explorer, 1))
             explorer.lvFile.Items(1).Selected = False
             explorer.lvFile.Items(0).Selected = True
             ' The preview timer's load is run here: a message box shown inside DoEvents would get
@@ -47,9 +36,21 @@ Public Class ExplorerTests
             TestData.MessageBoxes.Clear()
 
             explorer.Width += 40
-            Assert.Null(preview.GetValue(explorer))
+            Assert.Null(PreviewBitmap.GetValue(explorer))
         End Using
     End Sub
+
+    Private Shared ReadOnly PreviewBitmap As Reflection.FieldInfo = GetType(frmPropertyExplorer).GetField("_resultBitmap", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+
+    ''' <summary>Selects the item and waits for the preview timer to load it; gives the preview's bitmap.</summary>
+    Private Shared Function Preview(ByVal explorer As frmPropertyExplorer, ByVal item As Integer) As Drawing.Bitmap
+        explorer.lvFile.Items(item).Selected = True
+        Dim until As Date = Now.AddSeconds(5)
+        While PreviewBitmap.GetValue(explorer) Is Nothing AndAlso Now < until
+            Application.DoEvents()
+        End While
+        Return DirectCast(PreviewBitmap.GetValue(explorer), Drawing.Bitmap)
+    End Function
 
     <Fact>
     Public Sub EditorOkSavesAFolderPropertyThatMarksTheFolderAndAppliesToItsPictures()
