@@ -451,7 +451,8 @@ namespace Pririnex.TWCLeo
         private Bitmap DrawSub(Bitmap bmpOrg, bool preview)
         {
             this._le.Clear();
-            // The caller's bitmap; every other bitmap made here is released before returning.
+            // The caller's bitmap; the frame and the work copies made below are released once the
+            // result is drawn.
             Bitmap bmpSrc = bmpOrg;
 
             //フィルタ処理
