@@ -41,11 +41,11 @@ namespace Pririnex.TWCLeo
 		}
 
 		/// <summary>Registry Share</summary>
-		[DllImport("advapi32", EntryPoint = "RegOpenKey")]
+		[DllImport("advapi32", EntryPoint = "RegOpenKeyEx")]
 		private extern static int RegOpenKeyEx(int hKey, string lpSubKey, int ulOptions, int samDesired, ref int phkResult);
 
 		[DllImport("advapi32", EntryPoint = "RegQueryValueEx")]
-		private static extern int RegOpenKey(int hKey, string lpValueName, int lpReserved, int lpType, ref byte[] lpData, int lpcbData);
+		private static extern int RegQueryValueEx(int hKey, string lpValueName, int lpReserved, int lpType, ref byte[] lpData, int lpcbData);
 
 		#endregion
 
@@ -243,15 +243,15 @@ namespace Pririnex.TWCLeo
 		public static bool GetRgbFromRegText(ref int r, ref int g, ref int b, string regText)
 		{
 			//r
-			string g2b = GetToken(regText, 0, " ");
+			string token = GetToken(regText, 0, " ");
 			// Needs "r g b" split by spaces, each part 0..255; r, g and b may already be changed
 			// when a later part fails.
-			if(IsValidNumeric(g2b, 0, 255)) r = int.Parse(g2b); else return false;
-			g2b = GetToken(regText, 1, " ");
-			if(IsValidNumeric(g2b, 0, 255)) g = int.Parse(g2b); else return false;
+			if(IsValidNumeric(token, 0, 255)) r = int.Parse(token); else return false;
+			token = GetToken(regText, 1, " ");
+			if(IsValidNumeric(token, 0, 255)) g = int.Parse(token); else return false;
 			//b
-			g2b = GetToken(regText, 2, " ");
-			if(IsValidNumeric(g2b, 0, 255)) b = int.Parse(g2b); else return false;
+			token = GetToken(regText, 2, " ");
+			if(IsValidNumeric(token, 0, 255)) b = int.Parse(token); else return false;
 			return true;
 		}
 

@@ -379,8 +379,8 @@ namespace Pririnex.TWCLeo
                     endPos = this._cd.CurrentImageNo + TWCLeoCore.SpecListBuffer;
 				}
 
-                ArrayList _al = new ArrayList();
-                ArrayList _alH = new ArrayList();
+                ArrayList al = new ArrayList();
+                ArrayList alH = new ArrayList();
 
                 try
                 {
@@ -392,13 +392,13 @@ namespace Pririnex.TWCLeo
                         line = sr.ReadLine();
                         if (startPos <= cnt && cnt <= endPos)
                         {
-                            _al.Add(line);
+                            al.Add(line);
                         }
                         // A startPosH of -1 means there is no wrapped segment, so reading can stop
                         // once endPos has been passed.
                         if (startPosH > -1 && startPosH <= cnt && cnt <= endPosH)
                         {
-                            _alH.Add(line);
+                            alH.Add(line);
                         }
                         if (startPosH == -1 && cnt > endPos)
                         {
@@ -409,9 +409,9 @@ namespace Pririnex.TWCLeo
 
                     // The wrapped segment comes first so that entries keep their circular order
                     // around the current image.
-                    tmpArray = _alH;
+                    tmpArray = alH;
 
-                    foreach (object o in _al)
+                    foreach (object o in al)
                     {
                         tmpArray.Add(o);
                     }
@@ -931,14 +931,14 @@ namespace Pririnex.TWCLeo
                 return;
             }
 
-            int r = 0;
-            int gb = 0;
-            int b = 0;
+            int red = 0;
+            int green = 0;
+            int blue = 0;
 
-            if (TWCLeoCore.GetDesktopColor(ref r, ref gb, ref b))
+            if (TWCLeoCore.GetDesktopColor(ref red, ref green, ref blue))
             {
                 g.FillRectangle(
-                    new SolidBrush(Color.FromArgb(r, gb, b)),
+                    new SolidBrush(Color.FromArgb(red, green, blue)),
                     0, 0, width, height);
             }
         }
@@ -1004,7 +1004,7 @@ namespace Pririnex.TWCLeo
                     case 2:
                         {
                             uint r = 0;
-                            uint gb = 0;
+                            uint g = 0;
                             uint b = 0;
                             uint ave = 0;
 
@@ -1014,22 +1014,22 @@ namespace Pririnex.TWCLeo
                                 // Sepia shifts the grey value warm. For example, grey 100 becomes
                                 // (135,115,90), and the channels clamp at 255 and 0.
                                 r = ave > 220 ? 255 : ave + 35;
-                                gb = ave > 240 ? 255 : ave + 15;
+                                g = ave > 240 ? 255 : ave + 15;
                                 b = ave > 10 ? ave - 10 : 0;
-                                *pD++ = 0xff000000 + r * 0x10000 + gb * 0x100 + b;
+                                *pD++ = 0xff000000 + r * 0x10000 + g * 0x100 + b;
                             }
                         }
                         break;
                     case 3:
                         {
                             uint r = 0;
-                            uint gb = 0;
+                            uint g = 0;
                             uint b = 0;
                             uint ave = 0;
                             int valueR = this._pr.FilterCustomR;
                             int valueG = this._pr.FilterCustomG;
                             int valueB = this._pr.FilterCustomB;
-                            uint valueARaw = (uint)Math.Abs(valueR);
+                            uint valueAR = (uint)Math.Abs(valueR);
                             uint valueAG = (uint)Math.Abs(valueG);
                             uint valueAB = (uint)Math.Abs(valueB);
                             for (int i = iCount; i > 0; i--)
@@ -1040,19 +1040,19 @@ namespace Pririnex.TWCLeo
                                     // The custom tint adds or subtracts the absolute offset per
                                     // channel from the grey value, clamped to 0–255. For example,
                                     // with R = -30, grey 20 gives 0.
-                                    r = ave > 255 - valueARaw ? 255 : ave + valueARaw;
+                                    r = ave > 255 - valueAR ? 255 : ave + valueAR;
                                 }
                                 else
                                 {
-                                    r = ave > valueARaw ? ave - valueARaw : 0;
+                                    r = ave > valueAR ? ave - valueAR : 0;
                                 }
                                 if (valueG >= 0)
                                 {
-                                    gb = ave > 255 - valueAG ? 255 : ave + valueAG;
+                                    g = ave > 255 - valueAG ? 255 : ave + valueAG;
                                 }
                                 else
                                 {
-                                    gb = ave > valueAG ? ave - valueAG : 0;
+                                    g = ave > valueAG ? ave - valueAG : 0;
                                 }
                                 if (valueB >= 0)
                                 {
@@ -1062,7 +1062,7 @@ namespace Pririnex.TWCLeo
                                 {
                                     b = ave > valueAB ? ave - valueAB : 0;
                                 }
-                                *pD++ = 0xff000000 + r * 0x10000 + gb * 0x100 + b;
+                                *pD++ = 0xff000000 + r * 0x10000 + g * 0x100 + b;
                             }
                         }
                         break;
