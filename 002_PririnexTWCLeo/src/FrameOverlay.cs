@@ -31,11 +31,9 @@ namespace Pririnex.TWCLeo
                 // The target lock covers the whole target, so the overlay must be at least as
                 // large or LockBits throws.
                 bmdTarget = drawTarget.LockBits(r, ImageLockMode.ReadWrite, PixelFormat.Format32bppArgb);
-                IntPtr sTarget = bmdTarget.Scan0;
-				uint* pTarget = (uint*)sTarget.ToPointer();
+				uint* pTarget = (uint*)bmdTarget.Scan0.ToPointer();
                 bmdOverlay = overlay.LockBits(r, ImageLockMode.ReadOnly, PixelFormat.Format32bppRgb);
-				IntPtr sOverlay = bmdOverlay.Scan0;
-				uint* pOverlay =(uint*)sOverlay.ToPointer();
+				uint* pOverlay =(uint*)bmdOverlay.Scan0.ToPointer();
 				int len = drawTarget.Width * drawTarget.Height;
 				for (int i = len; i > 0; i--)
 				{

@@ -26,7 +26,7 @@ namespace Pririnex.TWCLeo
 			}
 			// Gives null, not an empty array, when no folder matches.
 			if(al.Count == 0) return null;
-            string[] ret = (string[])al.ToArray(System.Type.GetType("System.String"));
+            string[] ret = (string[])al.ToArray(typeof(string));
             System.Array.Sort(ret);
             return ret;
 		}

@@ -308,7 +308,7 @@ namespace Pririnex.TWCLeo
 		{
 			//塩漬け ~ すでに DataTable を継承して実装済みだが, Property の分類なので ~
 			//030701 特に4つめの sortorder 文字列が気に食わないがプロンプトからのテストはパス
-			DataTable dt = (DataTable)Share.CopyDataTable(_prof.Property); //コピーする
+			DataTable dt = Share.CopyDataTable(_prof.Property); //コピーする
 			// Sorting on PropertyType puts "b" ahead of "f" and "i", so BasicProperty stays at row
 			// 0; Path and Filename then order rows inside each type.
 			DataRow[] dr = dt.Select("", "PropertyType, Path, Filename"); //整列

@@ -312,9 +312,7 @@ namespace Pririnex.TWCLeo
 					buffer.Sort();
 					break;
 				case "1":
-					IComparer comparer = new CompReverse();
-					buffer.Sort(comparer);
-					comparer = null;
+					buffer.Sort(new CompReverse());
 					break;
 				default:
 					string tmp;

@@ -186,7 +186,6 @@ namespace Pririnex.TWCLeo
             }
 
 			//壁紙URLのリストの取得
-            this._list = new ArrayList();
             // MountList sets newPos to the chosen image's index inside the returned list, which is
             // not its line number in the file when the list is windowed.
             int newPos = 0;
@@ -539,22 +538,19 @@ namespace Pririnex.TWCLeo
                         if (fName != "")
                         {
                             MetafileData fData = null;
-                            Types.FrameMode fMode = Types.FrameMode.Normal;
-                            this._tlc.GetFrameInfo(fMode, fName, out fData, out bmpFrame);
+                            this._tlc.GetFrameInfo(Types.FrameMode.Normal, fName, out fData, out bmpFrame);
                         }
                         break;
                     case "1":
                         {
                             MetafileData fData = null;
-                            Types.FrameMode fMode = Types.FrameMode.Underlay;
-                            this._tlc.GetFrameInfo(fMode, fName, out fData, out bmpFrame);
+                            this._tlc.GetFrameInfo(Types.FrameMode.Underlay, fName, out fData, out bmpFrame);
                         }
                         break;
                     case "2":
                         {
                             MetafileData fData = null;
-                            Types.FrameMode fMode = Types.FrameMode.Overlay;
-                            this._tlc.GetFrameInfo(fMode, fName, out fData, out bmpFrame);
+                            this._tlc.GetFrameInfo(Types.FrameMode.Overlay, fName, out fData, out bmpFrame);
                         }
                         break;
                 }
@@ -769,10 +765,10 @@ namespace Pririnex.TWCLeo
             switch (this._pr.AlignMode)
             {
                 case "0":
-                    double xx = (double)x;
-                    double yy = (double)y;
-                    double valueX = (double)xSize;
-                    double valueY = (double)ySize;
+                    double xx = x;
+                    double yy = y;
+                    double valueX = xSize;
+                    double valueY = ySize;
                     // Cut mode computes the largest source region that has the target's aspect
                     // ratio. For example, a 2000x1000 source into 800x600 gives 1333x1000.
                     double d1 = xx / yy;
@@ -983,11 +979,9 @@ namespace Pririnex.TWCLeo
                 // 0xAARRGGBB; alpha is forced to opaque on write.
                 bmpData = bmpWork.LockBits(new Rectangle(0, 0, bmp.Width, bmp.Height), ImageLockMode.ReadWrite, PixelFormat.Format32bppArgb);
 
-                IntPtr iPtr = bmpData.Scan0;
+                uint* pD = (uint*)bmpData.Scan0.ToPointer();
 
-                uint* pD = (uint*)iPtr.ToPointer();
-
-                int iCount = (int)(bmp.Width * bmp.Height);
+                int iCount = bmp.Width * bmp.Height;
 
                 switch (filterMode)
                 {
