@@ -7,7 +7,7 @@ namespace Pririnex.TWCLeo
 	/// </summary>
 	internal class FrameManager
 	{
-		public FrameManager(){} //no main 'new'
+		public FrameManager(){}
 		
 		public static IFrame GetInstance(Types.FrameMode fm, Env env)
 		{

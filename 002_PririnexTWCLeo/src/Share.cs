@@ -260,7 +260,6 @@ namespace Pririnex.TWCLeo
 		#region システム系関数
 
 		/// <summary>OSの種類を取得</summary>
-		/// <remarks>main call used, !no local 'Environment'!</remarks>
 		public static OSVer GetOSVer()
 		{
             OperatingSystem os = System.Environment.OSVersion;

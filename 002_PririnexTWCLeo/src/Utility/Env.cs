@@ -50,8 +50,7 @@ namespace Pririnex.TWCLeo.Utility
 			PrepareBasePath(Application.StartupPath);
 		}
 
-        // 'Prepare..': below...
-		#region 準備" メソッド
+		#region 準備メソッド
 		/// <summary>run path は別途規定(初期化時のみ要求)</summary>
 		private void PrepareBasePath(string runPath)
 		{
