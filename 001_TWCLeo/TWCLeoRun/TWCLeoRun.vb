@@ -17,12 +17,12 @@ Public Module TWCLeoRun
                 Return 0
             End If
             core.ProfileName = GD.SelectedProfileName
-            Dim cd As ProfileData = core.LoadProfile
-            If (cd Is Nothing) OrElse (cd.Basic.ListCount <= 0) Then
+            Dim profile As ProfileData = core.LoadProfile
+            If (profile Is Nothing) OrElse (profile.Basic.ListCount <= 0) Then
                 Console.Error.WriteLine("設定が不完全です。壁紙設定を完了してください")
                 Return 1
             End If
-            exec = New TWCLeoExec(core, cd)
+            exec = New TWCLeoExec(core, profile)
             exec.RunWallpaperMode(Types.RunMode.NormalNext)
             If exec.LastError.IsError Then
                 Console.Error.WriteLine(exec.LastError.ErrorMsg & " " & exec.LastError.ErrorPos)

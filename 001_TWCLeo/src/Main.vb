@@ -26,7 +26,7 @@ Module Main
         Dim mu As System.Threading.Mutex
 
         Try
-            Dim createdNew As Boolean
+            Dim alreadyRunning As Boolean
             '二重起動チェック
             Try
                 ' The mutex name is shared by every process, so a second copy finds it already
@@ -34,7 +34,7 @@ Module Main
                 mu = New System.Threading.Mutex(False, "TWC.NET Leo")
 
                 'すでに起動していると、mutexは得られない
-                createdNew = Not mu.WaitOne(0, False)
+                alreadyRunning = Not mu.WaitOne(0, False)
             Catch ex As Exception
                 ' If creating or waiting on the mutex fails, release and close whatever was
                 ' obtained. Each call is guarded on its own so one failure does not skip the
@@ -56,11 +56,11 @@ Module Main
 
                 End Try
                 mu = Nothing
-                createdNew = True
+                alreadyRunning = True
             End Try
-            ' createdNew is True when the mutex could not be taken or could not be set up; either
+            ' alreadyRunning is True when the mutex could not be taken or could not be set up; either
             ' case stops startup here.
-            If createdNew Then
+            If alreadyRunning Then
                 MsgBox("既に起動済みです", MsgBoxStyle.Critical, TWCLeoCore.VERSION_TEXT)
                 Exit Sub
             End If

@@ -56,14 +56,14 @@ Public Class frmPlayer
                 Exit Sub
             End If
             core.ProfileName = GD.SelectedProfileName
-            Dim cd As ProfileData = core.LoadProfile
+            Dim profile As ProfileData = core.LoadProfile
             ' A profile with ListCount of zero or less has nothing to switch to.
-            If (cd Is Nothing) OrElse (cd.Basic.ListCount <= 0) Then
+            If (profile Is Nothing) OrElse (profile.Basic.ListCount <= 0) Then
                 '設定されてない
                 MsgBox("設定が不完全です。壁紙設定を完了してください", MsgBoxStyle.Critical, TWCLeoCore.VERSION_TEXT)
                 Exit Sub
             End If
-            exec = New TWCLeoExec(core, cd)
+            exec = New TWCLeoExec(core, profile)
             exec.RunWallpaperMode(mode)
             If exec.LastError.IsError Then
                 MsgBox(exec.LastError.ErrorMsg + vbCrLf + exec.LastError.ErrorPos, MsgBoxStyle.Exclamation, TWCLeoCore.VERSION_TEXT)
@@ -206,13 +206,13 @@ Public Class frmPlayer
             CurrentImageName = Main.CD.CurrentImageName
             LastChangedDate = Main.CD.LastChangedDate
         End If
-        Dim Text As String
-        Text = "プロファイル:「" + ProfileName + "」" + vbCrLf
+        Dim message As String
+        message = "プロファイル:「" + ProfileName + "」" + vbCrLf
         If CurrentImageName <> "" Then
-            Text = Text + "ファイル名:「" + CurrentImageName + "」" + vbCrLf
-            Text = Text + "最終変更日時:" + LastChangedDate + vbCrLf
+            message = message + "ファイル名:「" + CurrentImageName + "」" + vbCrLf
+            message = message + "最終変更日時:" + LastChangedDate + vbCrLf
         End If
-        MsgBox(Text, MsgBoxStyle.Information, TWCLeoCore.VERSION_TEXT)
+        MsgBox(message, MsgBoxStyle.Information, TWCLeoCore.VERSION_TEXT)
     End Sub
 
     ''****************************************************************

@@ -109,7 +109,7 @@ Public Class frmProfSelector
         Me.Close()
     End Sub
 
-    Private Sub frmProfSel_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmProfSelector_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         If BootParams.Contains("ProfileSelectMode") Then
             _selectOnly = True
         End If

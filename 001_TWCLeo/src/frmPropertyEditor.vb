@@ -628,7 +628,7 @@ Partial Public Class frmPropertyEditor
 
     End Sub
 
-    Private Sub frmProperty_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmPropertyEditor_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         'リザルト用データを入手
         _prop = DirectCast(BootParams("Property"), Pririnex.TWCLeo.Data.Prof.PropertyRow)

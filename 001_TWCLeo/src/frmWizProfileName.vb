@@ -16,7 +16,7 @@ Public Class frmWizProfileName
 
     End Sub
 
-#Region "-- Основные процедуры и функции -- "
+#Region "-- 主要プロシージャ・関数 -- "
     Private Sub SetGUIStatus()
         If _prepare Then Exit Sub
 
