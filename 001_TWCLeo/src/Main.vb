@@ -307,7 +307,6 @@ Retry:
     ' Return     : 結果
     '*******************************************************************************
     Friend Function ProcessCreateWizard() As Boolean
-        Dim frmFirst As frmWizFirst
         Dim frmProfName As frmWizProfileName
         Dim profileName As String = ""
         ' AddFirstProfile moves TLC and PD onto the new profile; the profile being edited is put
@@ -332,7 +331,6 @@ Retry:
         Catch ex As Exception
             MsgBox(ex.ToString(), MsgBoxStyle.Critical, TWCLeoCore.VERSION_TEXT)
         Finally
-            If Not frmFirst Is Nothing Then frmFirst.Dispose()
             If Not frmProfName Is Nothing Then frmProfName.Dispose()
             TLC.ProfileName = editName
             PD = editPD

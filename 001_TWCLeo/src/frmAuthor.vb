@@ -36,12 +36,9 @@ Public Class frmAuthor
 			Exit Sub
 		End If
 
-		Dim p As New System.Diagnostics.Process()
 		Try
 			System.Diagnostics.Process.Start(lnkUrl.Text)
 		Catch ex As Exception
-		Finally
-			p.Dispose()
 		End Try
 	End Sub
 
@@ -50,14 +47,11 @@ Public Class frmAuthor
 			Exit Sub
 		End If
 
-		Dim p As New System.Diagnostics.Process()
 		Try
 			' The label shows the bare address; the mailto: prefix makes the shell open a new
 			' message instead of treating it as a file.
 			System.Diagnostics.Process.Start("mailto:" & lnkMailto.Text)
 		Catch ex As Exception
-		Finally
-			p.Dispose()
 		End Try
 	End Sub
 

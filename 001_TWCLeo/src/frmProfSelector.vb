@@ -77,8 +77,7 @@ Public Class frmProfSelector
     Private Sub AddProc()
         Dim nm As String
         Do
-            Dim dfn As String = IIf(Me.lstMain.Items.Count = 0, "", "").ToString
-            nm = InputBox("作成するプロファイル名を入力してください", "プロファイルの新規作成", dfn, Me.Left, Me.Top)
+            nm = InputBox("作成するプロファイル名を入力してください", "プロファイルの新規作成", "", Me.Left, Me.Top)
             If nm = "" Then
                 Return
             End If

@@ -102,14 +102,10 @@ Partial Public Class frmPropertyEditor
             rdoAlign_1.Enabled = True
             rdoAlign_2.Enabled = True
 
-            chkRGB = chkRGB
-
             rdoDisplay_0.Enabled = True
             rdoDisplay_1.Enabled = True
             rdoDisplay_2.Enabled = True
             cmdFrameClear.Enabled = True
-
-            chkFrame = chkFrame
 
             txtLeftSpace.Enabled = True
             txtRightSpace.Enabled = True
@@ -870,13 +866,13 @@ Partial Public Class frmPropertyEditor
     Private Sub cMenuFrame_Popup(ByVal sender As Object, ByVal e As System.EventArgs) Handles cMenuFrame.Popup
         ' The item is re-enabled on each popup, then disabled if no author data is found. _ad is
         ' kept for miAuthor_Click.
-        cMenuFrame.MenuItems(0).Enabled = True
+        miAuthor.Enabled = True
 
         Dim filename As String
 
         If _folderMode Then
             If lstFrame.SelectedIndex = -1 Then
-                cMenuFrame.MenuItems(0).Enabled = False
+                miAuthor.Enabled = False
                 Exit Sub
             End If
             filename = lstFrame.SelectedItem.ToString
@@ -889,7 +885,7 @@ Partial Public Class frmPropertyEditor
         _ad = TLC.GetAuthorData(filename.Replace("\", ""))
 
         If _ad Is Nothing Then
-            cMenuFrame.MenuItems(0).Enabled = False
+            miAuthor.Enabled = False
         End If
     End Sub
 
@@ -916,16 +912,16 @@ Partial Public Class frmPropertyEditor
     Private Sub tbRed_Scroll(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tbRed.Scroll
         ' The label shows five times the slider, so slider -3 shows "-15", matching what MountData
         ' stores.
-        lblRed.Text = CStr((CInt(tbRed.Value) * 5))
+        lblRed.Text = CStr(tbRed.Value * 5)
         MountData(True)
     End Sub
 
     Private Sub tbGreen_Scroll(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tbGreen.Scroll
-        lblGreen.Text = CStr((CInt(tbGreen.Value) * 5))
+        lblGreen.Text = CStr(tbGreen.Value * 5)
         MountData(True)
     End Sub
     Private Sub tbBlue_Scroll(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tbBlue.Scroll
-        lblBlue.Text = CStr((CInt(tbBlue.Value) * 5))
+        lblBlue.Text = CStr(tbBlue.Value * 5)
         MountData(True)
     End Sub
 

@@ -141,12 +141,9 @@ Public Class frmPropertyExplorer
     ''' マーカーの削除( □ または ■ )
     ''' </summary>
     Private Function RemoveMark(ByVal text As String) As String
-        Dim work As String
-
         ' Every mark in the string is removed, not only a leading one, because a FullPath carries
         ' one mark per level.
-        work = text.Replace("□", "")
-        Return work.Replace("■", "")
+        Return text.Replace("□", "").Replace("■", "")
     End Function
 
     ''' <summary>
@@ -544,7 +541,7 @@ Public Class frmPropertyExplorer
     ''' <param name="e">indirect</param>
     Private Sub tvFolder_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles tvFolder.KeyPress
 
-        If e.KeyChar = Chr(13) Then
+        If e.KeyChar = ControlChars.Cr Then
             If tvFolder.SelectedNode Is Nothing Then Return
             EditProc(True)
         End If
@@ -557,7 +554,7 @@ Public Class frmPropertyExplorer
     ''' <param name="e">indirect</param>
     Private Sub lvFile_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles lvFile.KeyPress
 
-        If e.KeyChar = Chr(13) Then
+        If e.KeyChar = ControlChars.Cr Then
             If lvFile.SelectedItems.Count = 0 Then Exit Sub
             EditProc(False)
         End If
@@ -582,15 +579,15 @@ Public Class frmPropertyExplorer
         tvFolder.SelectedNode = node
         If tvFolder.SelectedNode Is Nothing Then
             ' ノードが選択されていない(所定の項目にない)
-            cMenuTv.MenuItems(0).Enabled = False
-            cMenuTv.MenuItems(2).Enabled = False
+            miTvEdit.Enabled = False
+            miTvDelete.Enabled = False
         Else
-            cMenuTv.MenuItems(0).Enabled = True
+            miTvEdit.Enabled = True
             ' ルートノード、または属性指定なしのノードならば削除不可
             If tvFolder.SelectedNode Is _rootNode OrElse tvFolder.SelectedNode.Text.Substring(0, 1) = "□" Then
-                cMenuTv.MenuItems(2).Enabled = False
+                miTvDelete.Enabled = False
             Else
-                cMenuTv.MenuItems(2).Enabled = True
+                miTvDelete.Enabled = True
             End If
         End If
     End Sub
@@ -607,11 +604,11 @@ Public Class frmPropertyExplorer
 
         If lvFile.Items.Count = 0 OrElse lvFile.SelectedItems.Count = 0 Then
             ' アイテムが選択されていない
-            cMenuLv.MenuItems(0).Enabled = False
-            cMenuLv.MenuItems(2).Enabled = False
+            miLvEdit.Enabled = False
+            miLvDelete.Enabled = False
             Return
         Else
-            cMenuLv.MenuItems(0).Enabled = True
+            miLvEdit.Enabled = True
             ' 属性指定済み属性がある場合は削除可能
             i = 0
             For Each item In lvFile.SelectedItems
@@ -621,9 +618,9 @@ Public Class frmPropertyExplorer
                 End If
             Next
             If i = 0 Then
-                cMenuLv.MenuItems(2).Enabled = False
+                miLvDelete.Enabled = False
             Else
-                cMenuLv.MenuItems(2).Enabled = True
+                miLvDelete.Enabled = True
             End If
         End If
     End Sub
@@ -716,14 +713,11 @@ Public Class frmPropertyExplorer
     ''' <param name="e">indirect</param>
     Private Sub miTopic_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles miTopic.Click
 
-        Dim ps As New System.Diagnostics.Process
         Try
             ' The relative path is resolved against the process's current directory; a failure to
             ' open help is ignored.
             System.Diagnostics.Process.Start(".\helpleo.chm")
         Catch ex As Exception
-        Finally
-            ps.Dispose()
         End Try
     End Sub
 

@@ -26,15 +26,11 @@ Public Class frmVer
     '概要    : Ver情報内のリンクボタンをクリックした時に発生するイベント関数
     '------------------------------------------------------------------------------------------------------------------------
     Private Sub LinkLabel1_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
-        Dim objProcess As New Process()
-
         ' A URL passed to Process.Start is opened by the shell in the default web browser.
         Try
             'Webへアクセス
             Process.Start("http://homepage.example/n1/index.htm")
         Catch ex As System.Exception
-        Finally
-            objProcess.Dispose()
         End Try
     End Sub
 

@@ -16,16 +16,16 @@ Public Class frmWizContinue
 #End Region
 
     Private Sub frmWizContinue_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        ' A multiline TextBox breaks lines only on Chr(13)+Chr(10), so a lone Chr(10) as used in
-        ' the label would not start a new line here.
-        Me.txtNote.Text = "TWCLeo壁紙切替(TWCLeoRun.exe)を実行することで壁紙を切り替えることができます。" + Chr(13) + Chr(10) + Chr(13) + Chr(10)
-        Me.txtNote.Text += "「詳細設定」ボタンを押すと、引き続き細かい指定を行うことができます：" + Chr(13) + Chr(10)
-        Me.txtNote.Text += "　・壁紙サイズ" + Chr(13) + Chr(10)
-        Me.txtNote.Text += "　・壁紙の明るさ" + Chr(13) + Chr(10)
-        Me.txtNote.Text += "　・フィルター効果(モノクロ／セピア他)" + Chr(13) + Chr(10)
-        Me.txtNote.Text += "　・アンダーレイフレーム" + Chr(13) + Chr(10)
-        Me.txtNote.Text += "　・オーバーレイフレーム" + Chr(13) + Chr(10)
-        Me.txtNote.Text += "など。是非お試しください。" + Chr(13) + Chr(10) + Chr(13) + Chr(10)
+        ' A multiline TextBox breaks lines only on vbCrLf, so a lone vbLf as used in the label
+        ' would not start a new line here.
+        Me.txtNote.Text = "TWCLeo壁紙切替(TWCLeoRun.exe)を実行することで壁紙を切り替えることができます。" + vbCrLf + vbCrLf
+        Me.txtNote.Text += "「詳細設定」ボタンを押すと、引き続き細かい指定を行うことができます：" + vbCrLf
+        Me.txtNote.Text += "　・壁紙サイズ" + vbCrLf
+        Me.txtNote.Text += "　・壁紙の明るさ" + vbCrLf
+        Me.txtNote.Text += "　・フィルター効果(モノクロ／セピア他)" + vbCrLf
+        Me.txtNote.Text += "　・アンダーレイフレーム" + vbCrLf
+        Me.txtNote.Text += "　・オーバーレイフレーム" + vbCrLf
+        Me.txtNote.Text += "など。是非お試しください。" + vbCrLf + vbCrLf
         Me.txtNote.Text += "指定時刻で壁紙を切り替えたい場合、タスクスケジューラを利用してください。"
         Me.CancelButton = Me.cmdCancel
     End Sub

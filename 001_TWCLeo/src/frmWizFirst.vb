@@ -17,11 +17,11 @@ Public Class frmWizFirst
 
 
     Private Sub frmWizFirst_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Me.lblMsg.Text = "このたびは、TWC.NET Leoを選択して頂き、" + Chr(10) + _
-            "誠にありがとうございます。" + Chr(10) + Chr(10) + _
-            "それでは、これから初期設定を行いましょう。" + Chr(10) + Chr(10) + _
-            "ここで終了を選んだ場合、" + Chr(10) + _
-            "TWCLeo設定(TWCLeo.exe)を実行する事で、" + Chr(10) + _
+        Me.lblMsg.Text = "このたびは、TWC.NET Leoを選択して頂き、" + vbLf + _
+            "誠にありがとうございます。" + vbLf + vbLf + _
+            "それでは、これから初期設定を行いましょう。" + vbLf + vbLf + _
+            "ここで終了を選んだ場合、" + vbLf + _
+            "TWCLeo設定(TWCLeo.exe)を実行する事で、" + vbLf + _
             "再びこの画面を起動できます。"
         ' Esc presses cmdCancel, the same as choosing 終了.
         Me.CancelButton = Me.cmdCancel
